@@ -27,6 +27,7 @@ Module Server
 
     Private Sub Serve(client As TcpClient)
         Using client
+            client.NoDelay = True
             Dim s = client.GetStream()
             Dim type As Byte, msg As Byte()
             Try
