@@ -148,21 +148,21 @@ Module Server
     End Function
 
     ' One RPC parameter: name, status, TYPE_INFO and value, for the types SqlClient sends for
-    ' strings and numbers: INTN, BITN, FLTN, NVARCHAR and NCHAR.
+    ' integers and strings: INTN, NVARCHAR and NCHAR.
     Private Function ReadParam(r As BinaryReader) As SqliteParameter
         Dim name = Encoding.Unicode.GetString(r.ReadBytes(r.ReadByte() * 2))
         r.ReadByte()
         Dim type = r.ReadByte()
         Dim value As Object = DBNull.Value
         Select Case type
-            Case &H26, &H68, &H6D
+            Case &H26
                 r.ReadByte()
                 Dim b = r.ReadBytes(r.ReadByte())
                 Select Case b.Length
                     Case 1 : value = b(0)
                     Case 2 : value = BitConverter.ToInt16(b, 0)
-                    Case 4 : value = If(type = &H6D, CObj(BitConverter.ToSingle(b, 0)), BitConverter.ToInt32(b, 0))
-                    Case 8 : value = If(type = &H6D, CObj(BitConverter.ToDouble(b, 0)), BitConverter.ToInt64(b, 0))
+                    Case 4 : value = BitConverter.ToInt32(b, 0)
+                    Case 8 : value = BitConverter.ToInt64(b, 0)
                 End Select
             Case &HE7, &HEF
                 Dim max = r.ReadUInt16()
@@ -186,8 +186,8 @@ Module Server
         Return New SqliteParameter(name, value)
     End Function
 
-    ' COLMETADATA, ROWs and DONE. A column goes as INT where all its integers fit, else BIGINT; as
-    ' FLOAT where it holds other numbers; else as NVARCHAR.
+    ' COLMETADATA, ROWs and DONE. A column of integers goes as INT where they all fit, else as
+    ' BIGINT; any other column as NVARCHAR.
     Private Sub WriteResult(w As BinaryWriter, rd As SqliteDataReader)
         Dim rows As New List(Of Object())
         While rd.Read()
@@ -195,46 +195,36 @@ Module Server
             rd.GetValues(v)
             rows.Add(v)
         End While
-        Dim kinds(rd.FieldCount - 1) As Byte, sizes(rd.FieldCount - 1) As Byte
+        ' sizes: 4 (INT) or 8 (BIGINT) for a column of integers, 0 for NVARCHAR
+        Dim sizes(rd.FieldCount - 1) As Byte
         w.Write(CByte(&H81)) : w.Write(CUShort(rd.FieldCount))
         For c = 0 To rd.FieldCount - 1
             Dim col = c
             Dim values = rows.Select(Function(x) x(col)).Where(Function(x) Not IsDBNull(x)).ToList()
-            Dim integral = values.All(Function(x) TypeOf x Is Long OrElse TypeOf x Is Integer OrElse TypeOf x Is Short OrElse TypeOf x Is Byte)
-            If values.Count > 0 AndAlso integral Then
-                kinds(c) = &H26
+            If values.Count > 0 AndAlso values.All(Function(x) TypeOf x Is Long OrElse TypeOf x Is Integer OrElse TypeOf x Is Short OrElse TypeOf x Is Byte) Then
                 sizes(c) = If(values.All(Function(x) CLng(x) >= Integer.MinValue AndAlso CLng(x) <= Integer.MaxValue), 4, 8)
-            ElseIf values.Count > 0 AndAlso values.All(Function(x) IsNumeric(x) AndAlso Not TypeOf x Is String) Then
-                kinds(c) = &H6D : sizes(c) = 8
-            Else
-                kinds(c) = &HE7
             End If
-            w.Write(0UI) : w.Write(CUShort(1)) : w.Write(kinds(c))
-            If kinds(c) = &HE7 Then
-                w.Write(CUShort(8000)) : w.Write(collation)
+            w.Write(0UI) : w.Write(CUShort(1))
+            If sizes(c) = 0 Then
+                w.Write(CByte(&HE7)) : w.Write(CUShort(8000)) : w.Write(collation)
             Else
-                w.Write(sizes(c))
+                w.Write(CByte(&H26)) : w.Write(sizes(c))
             End If
             BVarchar(w, rd.GetName(c))
         Next
         For Each row In rows
             w.Write(CByte(&HD1))
             For c = 0 To row.Length - 1
-                If kinds(c) = &HE7 Then
+                If sizes(c) = 0 Then
                     Dim b = If(IsDBNull(row(c)), Nothing, Encoding.Unicode.GetBytes(CStr(row(c))))
                     w.Write(If(b Is Nothing, &HFFFFUS, CUShort(b.Length)))
                     If b IsNot Nothing Then w.Write(b)
                 ElseIf IsDBNull(row(c)) Then
                     w.Write(CByte(0))
+                ElseIf sizes(c) = 4 Then
+                    w.Write(sizes(c)) : w.Write(CInt(row(c)))
                 Else
-                    w.Write(sizes(c))
-                    If kinds(c) = &H6D Then
-                        w.Write(CDbl(row(c)))
-                    ElseIf sizes(c) = 4 Then
-                        w.Write(CInt(row(c)))
-                    Else
-                        w.Write(CLng(row(c)))
-                    End If
+                    w.Write(sizes(c)) : w.Write(CLng(row(c)))
                 End If
             Next
         Next
