@@ -250,7 +250,7 @@ Public Class Dia_Touch選択
             Case en選択TYPE.PETマスタ
                 ' CD is the owner's 顧客CD, not a pet code. Choosing a pet therefore returns the
                 ' customer code.
-                strSQL &= " SELECT M_11_PET.顧客CD AS CD,顧客名,PET名 + '(' + 種別.種別名 + ')' AS 名称 ,"
+                strSQL &= " SELECT M_11_PET.顧客CD AS CD,顧客名,PET名 + '(' + ISNULL(種別.種別名,'') + ')' AS 名称 ,"
                 strSQL &= " '' AS 略称,"
                 strSQL &= " 0 AS 単価"
                 strSQL &= " FROM "
@@ -371,86 +371,90 @@ Public Class Dia_Touch選択
 
         cn = New SqlClient.SqlConnection(m_Local.strConnectionString)
         cn.Open()
-        cmd = New SqlClient.SqlCommand(strSQL, cn)
-        If m_Local.int選択TYPE = en選択TYPE.アイテムマスタ Then
-            ' An unset ITEM区分 is sent as an empty string, because SqlClient treats a parameter
-            ' whose value is Nothing as not supplied.
-            cmd.Parameters.AddWithValue("@ITEM区分", If(m_Local.strITEM区分, ""))
-        End If
-        dr = cmd.ExecuteReader()
+        Try
+            cmd = New SqlClient.SqlCommand(strSQL, cn)
+            If m_Local.int選択TYPE = en選択TYPE.アイテムマスタ Then
+                ' An unset ITEM区分 is sent as an empty string, because SqlClient treats a parameter
+                ' whose value is Nothing as not supplied.
+                cmd.Parameters.AddWithValue("@ITEM区分", If(m_Local.strITEM区分, ""))
+            End If
+            dr = cmd.ExecuteReader()
 
-        ' The reader stays usable after the command is disposed. It is closed with the connection
-        ' below.
-        cmd.Dispose()
+            ' The reader stays usable after the command is disposed. It is closed with the connection
+            ' below.
+            cmd.Dispose()
 
-        ' Only the count is reset on reload. Slots beyond it keep old values, but they are never
-        ' displayed.
-        m_Local.int件数 = 0
+            ' Only the count is reset on reload. Slots beyond it keep old values, but they are never
+            ' displayed.
+            m_Local.int件数 = 0
 
-        If m_Local.int選択TYPE = en選択TYPE.顧客PETマスタ Then
-            Dim lngKEY As Integer = 0
-            While (dr.Read())
-                ' The grouped path checks one slot ahead. A single row can close the current
-                ' entry, move to the next index and write there in the same pass.
-                If m_Local.arrITEM.Length <= m_Local.int件数 + 1 Then
-                    ReDim Preserve m_Local.arrITEM(m_Local.arrITEM.Length + 200)
-                End If
-                ' Rows arrive sorted by KANA and then 顧客CD, so each customer's pets are adjacent.
-                ' When the customer code changes, the open entry is closed with ")" and the next
-                ' slot is used. lngKEY = 0 means no earlier row has been read. Example: customer 5
-                ' with pets A and B, then customer 8 with pet C, gives "Name5(A,B)" and
-                ' "Name8(C)".
-                If Not lngKEY = 0 And lngKEY <> dr("顧客CD") Then
+            If m_Local.int選択TYPE = en選択TYPE.顧客PETマスタ Then
+                Dim lngKEY As Integer = 0
+                While (dr.Read())
+                    ' The grouped path checks one slot ahead. A single row can close the current
+                    ' entry, move to the next index and write there in the same pass.
+                    If m_Local.arrITEM.Length <= m_Local.int件数 + 1 Then
+                        ReDim Preserve m_Local.arrITEM(m_Local.arrITEM.Length + 200)
+                    End If
+                    ' Rows arrive sorted by KANA and then 顧客CD, so each customer's pets are adjacent.
+                    ' When the customer code changes, the open entry is closed with ")" and the next
+                    ' slot is used. lngKEY = 0 means no earlier row has been read. Example: customer 5
+                    ' with pets A and B, then customer 8 with pet C, gives "Name5(A,B)" and
+                    ' "Name8(C)".
+                    If Not lngKEY = 0 And lngKEY <> dr("顧客CD") Then
+                        m_Local.arrITEM(m_Local.int件数).str名称 = m_Local.arrITEM(m_Local.int件数).str名称 & ")"
+                        m_Local.int件数 += 1
+                    End If
+                    If lngKEY = dr("顧客CD") Then
+                        m_Local.arrITEM(m_Local.int件数).str名称 = m_Local.arrITEM(m_Local.int件数).str名称 & "," & dr("PET名")
+                    Else
+                        m_Local.arrITEM(m_Local.int件数).str名称 = dr("顧客名").ToString & "(" & dr("PET名")
+                        m_Local.arrITEM(m_Local.int件数).intCD = dr("顧客CD")
+                        m_Local.arrITEM(m_Local.int件数).int単価 = 0
+                        m_Local.arrITEM(m_Local.int件数).str略称 = dr("顧客名").ToString
+                    End If
+                    lngKEY = dr("顧客CD")       '前回の顧客コード
+                End While
+                ' This closes the last open group. With no rows, lngKEY stays 0, so nothing is added
+                ' and the count stays 0.
+                If lngKEY > 0 Then
                     m_Local.arrITEM(m_Local.int件数).str名称 = m_Local.arrITEM(m_Local.int件数).str名称 & ")"
                     m_Local.int件数 += 1
                 End If
-                If lngKEY = dr("顧客CD") Then
-                    m_Local.arrITEM(m_Local.int件数).str名称 = m_Local.arrITEM(m_Local.int件数).str名称 & "," & dr("PET名")
-                Else
-                    m_Local.arrITEM(m_Local.int件数).str名称 = dr("顧客名").ToString & "(" & dr("PET名")
-                    m_Local.arrITEM(m_Local.int件数).intCD = dr("顧客CD")
+            ElseIf m_Local.int選択TYPE = en選択TYPE.PETマスタ Then
+                '-----------------------------------------------
+                ' 例外処理 ＰＥＴ名を表示するようにする 
+                '-----------------------------------------------
+                While (dr.Read())
+                    If m_Local.arrITEM.Length <= m_Local.int件数 + 1 Then
+                        ReDim Preserve m_Local.arrITEM(m_Local.arrITEM.Length + 200)
+                    End If
+                    m_Local.arrITEM(m_Local.int件数).intCD = dr("CD")
+                    ' The name shows the pet and its type, then the customer name with 様 on a new
+                    ' line. 略称 is always empty for this type.
+                    m_Local.arrITEM(m_Local.int件数).str名称 = dr("名称").ToString & vbNewLine & dr("顧客名").ToString & "様"
                     m_Local.arrITEM(m_Local.int件数).int単価 = 0
-                    m_Local.arrITEM(m_Local.int件数).str略称 = dr("顧客名").ToString
-                End If
-                lngKEY = dr("顧客CD")       '前回の顧客コード
-            End While
-            ' This closes the last open group. With no rows, lngKEY stays 0, so nothing is added
-            ' and the count stays 0.
-            If lngKEY > 0 Then
-                m_Local.arrITEM(m_Local.int件数).str名称 = m_Local.arrITEM(m_Local.int件数).str名称 & ")"
-                m_Local.int件数 += 1
+                    m_Local.arrITEM(m_Local.int件数).str略称 = dr("略称").ToString
+                    m_Local.int件数 += 1
+                End While
+            Else
+                While (dr.Read())
+                    ' The plain path writes one slot per row, so it grows only when the array is full.
+                    If m_Local.arrITEM.Length <= m_Local.int件数 Then
+                        ReDim Preserve m_Local.arrITEM(m_Local.arrITEM.Length + 200)
+                    End If
+                    m_Local.arrITEM(m_Local.int件数).intCD = dr("CD")
+                    m_Local.arrITEM(m_Local.int件数).str名称 = dr("名称").ToString
+                    m_Local.arrITEM(m_Local.int件数).str略称 = dr("略称").ToString
+                    m_Local.arrITEM(m_Local.int件数).int単価 = dr("単価")
+                    m_Local.int件数 += 1
+                End While
             End If
-        ElseIf m_Local.int選択TYPE = en選択TYPE.PETマスタ Then
-            '-----------------------------------------------
-            ' 例外処理 ＰＥＴ名を表示するようにする 
-            '-----------------------------------------------
-            While (dr.Read())
-                If m_Local.arrITEM.Length <= m_Local.int件数 + 1 Then
-                    ReDim Preserve m_Local.arrITEM(m_Local.arrITEM.Length + 200)
-                End If
-                m_Local.arrITEM(m_Local.int件数).intCD = dr("CD")
-                ' The name shows the pet and its type, then the customer name with 様 on a new
-                ' line. 略称 is always empty for this type.
-                m_Local.arrITEM(m_Local.int件数).str名称 = dr("名称").ToString & vbNewLine & dr("顧客名").ToString & "様"
-                m_Local.arrITEM(m_Local.int件数).int単価 = 0
-                m_Local.arrITEM(m_Local.int件数).str略称 = dr("略称").ToString
-                m_Local.int件数 += 1
-            End While
-        Else
-            While (dr.Read())
-                ' The plain path writes one slot per row, so it grows only when the array is full.
-                If m_Local.arrITEM.Length <= m_Local.int件数 Then
-                    ReDim Preserve m_Local.arrITEM(m_Local.arrITEM.Length + 200)
-                End If
-                m_Local.arrITEM(m_Local.int件数).intCD = dr("CD")
-                m_Local.arrITEM(m_Local.int件数).str名称 = dr("名称").ToString
-                m_Local.arrITEM(m_Local.int件数).str略称 = dr("略称").ToString
-                m_Local.arrITEM(m_Local.int件数).int単価 = dr("単価")
-                m_Local.int件数 += 1
-            End While
-        End If
-        dr.Close()
-        cn.Close()
+            dr.Close()
+        Finally
+            ' The connection, and with it the reader, is closed even when the query or a read fails.
+            cn.Close()
+        End Try
 
 
     End Sub
