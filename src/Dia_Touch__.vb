@@ -216,7 +216,6 @@ Public Class Dia_Touch選択
         Dim dr As SqlClient.SqlDataReader
 
         Dim strSQL As String = ""
-        Dim strAdd(4) As String
 
         Select Case m_Local.int選択TYPE
             Case en選択TYPE.顧客マスタ
@@ -231,7 +230,7 @@ Public Class Dia_Touch選択
                 ' An empty condition, such as the Tag of 全て, skips the filter and lists every row.
                 ' Each kana in the condition is matched as a prefix of KANA, and the matches are
                 ' joined with OR.
-                If str条件.Length > 0 AndAlso str条件.Length > 0 Then
+                If str条件.Length > 0 Then
                     strSQL &= " AND ("
                     For i As Integer = 0 To str条件.Length - 1
                         If i = 0 Then
@@ -264,7 +263,7 @@ Public Class Dia_Touch選択
                 strSQL &= " WHERE "
                 strSQL &= "     ISNULL(M_11_PET.有効FLG,0)=0 "
                 strSQL &= " AND ISNULL(M_11_PET.削除済FLG,0)=0 "
-                If str条件.Length > 0 AndAlso str条件.Length > 0 Then
+                If str条件.Length > 0 Then
                     strSQL &= " AND ("
                     For i As Integer = 0 To str条件.Length - 1
                         If i = 0 Then
@@ -290,7 +289,7 @@ Public Class Dia_Touch選択
                 strSQL &= " WHERE "
                 strSQL &= "     ISNULL(M_10_顧客.有効FLG,0)=0 "
                 strSQL &= " AND ISNULL(M_10_顧客.削除済FLG,0)=0 "
-                If str条件.Length > 0 AndAlso str条件.Length > 0 Then
+                If str条件.Length > 0 Then
                     strSQL &= " AND ("
                     For i As Integer = 0 To str条件.Length - 1
                         If i = 0 Then
