@@ -465,9 +465,8 @@ Public Class Dia_Touch選択
         For i = 0 To m_Local.int件数 - 1
             If m_Local.intStartPos + i >= m_Local.int件数 Then Exit For
             int配列Pos = m_Local.intStartPos + i
-            ' The limit of 50 must match intBtnMAX and the 10x5 grid. Otherwise some records
-            ' either never show or index past btnITEM.
-            If i >= 50 Then Exit For
+            ' A page shows at most intBtnMAX records, one per button.
+            If i >= m_Local.intBtnMAX Then Exit For
             Call Set_名称(i, m_Local.arrITEM(int配列Pos).intCD, Space(1) & m_Local.arrITEM(int配列Pos).str名称.ToString, m_Local.arrITEM(int配列Pos).blnSelected, True)
         Next
 
@@ -481,9 +480,8 @@ Public Class Dia_Touch選択
     End Sub
     Private Sub Set_名称(ByVal BtnIndex As Integer, ByVal intCD As Integer, ByVal str名称 As String, ByVal Selected As Boolean, ByVal blnVisible As Boolean)
 
-        Dim col As Color = Color.Transparent
-        ' Only an item marked selected is shown in clickColor. All others get a transparent
-        ' background.
+        Dim col As Color = normalColor
+        ' Only an item marked selected is shown in clickColor. All others get normalColor.
         If Selected = True Then col = clickColor
 
         With m_Local.btnITEM(BtnIndex)
