@@ -34,7 +34,7 @@ Public Class Dia_Touch選択
         '　引数：なし
         '　説明：最大表示数取得,ボタン配列構造体変数の初期化,関数配列構造体の初期化
         '-----------------------------------------------------------------
-        Public Sub initalize()
+        Public Sub initialize()
             intBtnMAX = 50
             int開始CD = -1 : int終了CD = -1
 
@@ -355,7 +355,7 @@ Public Class Dia_Touch選択
                 strSQL &= " AND 見出区分=0"
                 strSQL &= " AND ISNULL(有効FLG,0)=0 "
                 strSQL &= " AND ISNULL(削除済FLG,0)=0 "
-                ' -1 means no bound, as set in initalize. With both bounds set, BETWEEN includes
+                ' -1 means no bound, as set in initialize. With both bounds set, BETWEEN includes
                 ' both ends.
                 If m_Local.int開始CD <> -1 And m_Local.int終了CD <> -1 Then
                     strSQL &= " AND ITEMCD BETWEEN " & m_Local.int開始CD & " AND " & m_Local.int終了CD
@@ -388,7 +388,7 @@ Public Class Dia_Touch選択
             m_Local.int件数 = 0
 
             If m_Local.int選択TYPE = en選択TYPE.顧客PETマスタ Then
-                Dim lngKEY As Integer = 0
+                Dim int前回顧客CD As Integer = 0
                 While (dr.Read())
                     ' The grouped path checks one slot ahead. A single row can close the current
                     ' entry, move to the next index and write there in the same pass.
@@ -397,14 +397,14 @@ Public Class Dia_Touch選択
                     End If
                     ' Rows arrive sorted by KANA and then 顧客CD, so each customer's pets are adjacent.
                     ' When the customer code changes, the open entry is closed with ")" and the next
-                    ' slot is used. lngKEY = 0 means no earlier row has been read. Example: customer 5
+                    ' slot is used. int前回顧客CD = 0 means no earlier row has been read. Example: customer 5
                     ' with pets A and B, then customer 8 with pet C, gives "Name5(A,B)" and
                     ' "Name8(C)".
-                    If Not lngKEY = 0 And lngKEY <> dr("顧客CD") Then
+                    If Not int前回顧客CD = 0 And int前回顧客CD <> dr("顧客CD") Then
                         m_Local.arrITEM(m_Local.int件数).str名称 = m_Local.arrITEM(m_Local.int件数).str名称 & ")"
                         m_Local.int件数 += 1
                     End If
-                    If lngKEY = dr("顧客CD") Then
+                    If int前回顧客CD = dr("顧客CD") Then
                         m_Local.arrITEM(m_Local.int件数).str名称 = m_Local.arrITEM(m_Local.int件数).str名称 & "," & dr("PET名")
                     Else
                         m_Local.arrITEM(m_Local.int件数).str名称 = dr("顧客名").ToString & "(" & dr("PET名")
@@ -412,11 +412,11 @@ Public Class Dia_Touch選択
                         m_Local.arrITEM(m_Local.int件数).int単価 = 0
                         m_Local.arrITEM(m_Local.int件数).str略称 = dr("顧客名").ToString
                     End If
-                    lngKEY = dr("顧客CD")       '前回の顧客コード
+                    int前回顧客CD = dr("顧客CD")       '前回の顧客コード
                 End While
-                ' This closes the last open group. With no rows, lngKEY stays 0, so nothing is added
+                ' This closes the last open group. With no rows, int前回顧客CD stays 0, so nothing is added
                 ' and the count stays 0.
-                If lngKEY > 0 Then
+                If int前回顧客CD > 0 Then
                     m_Local.arrITEM(m_Local.int件数).str名称 = m_Local.arrITEM(m_Local.int件数).str名称 & ")"
                     m_Local.int件数 += 1
                 End If
@@ -542,7 +542,7 @@ Public Class Dia_Touch選択
         InitializeComponent()
 
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
-        Call m_Local.initalize()
+        Call m_Local.initialize()
 
     End Sub
 
