@@ -467,7 +467,7 @@ Public Class Dia_Touch選択
             int配列Pos = m_Local.intStartPos + i
             ' A page shows at most intBtnMAX records, one per button.
             If i >= m_Local.intBtnMAX Then Exit For
-            Call Set_名称(i, m_Local.arrITEM(int配列Pos).intCD, Space(1) & m_Local.arrITEM(int配列Pos).str名称.ToString, m_Local.arrITEM(int配列Pos).blnSelected, True)
+            Call Set_名称(i, m_Local.arrITEM(int配列Pos).intCD, Space(1) & m_Local.arrITEM(int配列Pos).str名称, m_Local.arrITEM(int配列Pos).blnSelected, True)
         Next
 
         'アイテムのないボタンの削除
